@@ -91,15 +91,15 @@ Partial Public Class Nudge
 
     End Sub
 
-    Private Sub tbNudge_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub tbNudge_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tbNudge.TextChanged
         m_TextBoxValue = CIntlSafeSng(tbNudge.Text)
     End Sub
 
     Private Sub UserControl_Initialize()
 
         ' These must be set before any text is parsed, or parsing uses empty separators.
-        gsDecimalPoint = CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator
-        gsThousandSep = CultureInfo.CurrentUICulture.NumberFormat.NumberGroupSeparator
+        gsDecimalPoint = CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        gsThousandSep = CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator
         lbNudge.Content = "Nudge amount (mm)"
         m_DisplayAsStrip = False
 
@@ -136,7 +136,27 @@ Partial Public Class Nudge
     End Property
 
     Private Sub ArrangeControls()
+        ' The arrows in the strip's order, ◄ ▲ ▼ ►, with the row and column of each in the cross of htfsnudge.xaml
+        Dim bButtons() As Button = {bArrow3, bArrow0, bArrow2, bArrow1}
+        Dim iCrossRow() As Integer = {1, 0, 1, 1}
+        Dim iCrossColumn() As Integer = {0, 1, 1, 2}
+        Dim i As Integer
         If (m_DisplayAsStrip) Then
+            spNudge.Orientation = Orientation.Horizontal
+            gArrows.ColumnDefinitions(3).Width = New GridLength(24)
+            For i = 0 To 3
+                Grid.SetRow(bButtons(i), 0)
+                Grid.SetRowSpan(bButtons(i), 2)
+                Grid.SetColumn(bButtons(i), i)
+            Next
+        Else
+            spNudge.Orientation = Orientation.Vertical
+            gArrows.ColumnDefinitions(3).Width = New GridLength(0)
+            For i = 0 To 3
+                Grid.SetRow(bButtons(i), iCrossRow(i))
+                Grid.SetRowSpan(bButtons(i), 1)
+                Grid.SetColumn(bButtons(i), iCrossColumn(i))
+            Next
         End If
     End Sub
 
