@@ -33,15 +33,15 @@ Partial Public Class Nudge
         ' and converts its decimal separator to the dot before converting
         ' Performance penalty is minor
 
-        Dim ikey As Short
-        ikey = CShort(InStr(1, Expression, gsThousandSep))
+        Dim ikey As Integer
+        ikey = InStr(1, Expression, gsThousandSep)
         Do While ikey > 0
             Expression = Microsoft.VisualBasic.Left(Expression, ikey - 1) & Microsoft.VisualBasic.Mid(Expression, ikey + 1)
-            ikey = CShort(InStr(1, Expression, gsThousandSep))
+            ikey = InStr(1, Expression, gsThousandSep)
         Loop
 
         ' Only the first decimal separator is replaced, so Val stops reading at any later one.
-        ikey = CShort(InStr(1, Expression, gsDecimalPoint))  ' Convert decimal separator in current locale to "."
+        ikey = InStr(1, Expression, gsDecimalPoint)  ' Convert decimal separator in current locale to "."
         If ikey > 0 Then Mid(Expression, ikey, 1) = "."
 
         ' Val always reads "." as the decimal point, ignores the culture, stops at the first
@@ -62,10 +62,10 @@ Partial Public Class Nudge
     ''' </summary>
     Private Function ProcessNullTermSting(ByRef sNTermStr As String) As String
 
-        Dim lTmpLen As Short
+        Dim lTmpLen As Integer
         ProcessNullTermSting = sNTermStr
 
-        lTmpLen = CShort(InStr(ProcessNullTermSting, New String(Chr(0), 1)))
+        lTmpLen = InStr(ProcessNullTermSting, New String(Chr(0), 1))
         If lTmpLen > 0 Then
             ProcessNullTermSting = Microsoft.VisualBasic.Left(ProcessNullTermSting, lTmpLen - 1)
         End If
