@@ -1,7 +1,6 @@
 Option Strict On
 Option Explicit On
 
-Imports System.Runtime.CompilerServices
 Imports System.Globalization
 Imports System.Windows.Controls
 
@@ -47,7 +46,6 @@ Partial Public Class Nudge
         ' Val always reads "." as the decimal point, ignores the culture, stops at the first
         ' non-numeric character and returns 0 for empty or non-numeric text.
         CIntlSafeDbl = Val(Expression)
-        Exit Function
 
     End Function
     Private Function CIntlSafeSng(ByRef Expression As String) As Single
@@ -65,7 +63,7 @@ Partial Public Class Nudge
         Dim lTmpLen As Integer
         ProcessNullTermSting = sNTermStr
 
-        lTmpLen = InStr(ProcessNullTermSting, New String(Chr(0), 1))
+        lTmpLen = InStr(ProcessNullTermSting, vbNullChar)
         If lTmpLen > 0 Then
             ProcessNullTermSting = Microsoft.VisualBasic.Left(ProcessNullTermSting, lTmpLen - 1)
         End If
